@@ -587,7 +587,7 @@ Public Class frm_EditCont
                     ' Every insert gets a new ID. At the end of this branch swEditCont and
                     ' swCurrContID are set, so later saves from this form update this row instead
                     ' of inserting another.
-                    Dim strCurrContID As String = GetGuid()
+                    Dim strCurrContID As String = DBaseHandling.GetGuid()
                     With rs
                         .Open(strSQL, intConDatabase, LockType.Optimistic)
                         .AddNew()
@@ -1261,7 +1261,7 @@ Public Class frm_EditCont
         tempAppBDay.Categories = ""
         tempAppBDay.Update()
         ' fldEventID gets a new GUID, and fldAppOID ties the row to the Pocket Outlook item.
-        Dim EventId As String = GetGuid()
+        Dim EventId As String = DBaseHandling.GetGuid()
         Dim tempNewRow As Data.DataRow = frmMain.dset.Tables("tblAppointments").NewRow
         Dim strSQL As String
         Dim rs As Recordset
@@ -1321,7 +1321,7 @@ Public Class frm_EditCont
             tempAppAnni.Sensitivity = Sensitivity.Normal
             tempAppAnni.Categories = ""
         End With
-        Dim EventId As String = GetGuid()
+        Dim EventId As String = DBaseHandling.GetGuid()
         Try
             tempAppAnni.Update()
 

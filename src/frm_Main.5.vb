@@ -83,6 +83,76 @@ Partial Public Class frm_Main
     End Sub
 
     ''' <summary>
+    ''' Rebuilds the month view from tblContacts: the birthdays, or in the anniversary section the
+    ''' anniversaries. True shows wkSelDate up to one month later, False the calendar month of
+    ''' wkSelDate. Each month gets a template-0 header row, then its events in date order as
+    ''' template-1 rows (template 2 when selected) with the contact ID in item 4.
+    ''' </summary>
+    Private Sub ShowEventsInRange(ByVal FromSelDate As Boolean)
+        Dim wkRow As DataRow
+        Dim wkFirst As Date
+        Dim wkLast As Date
+        Dim wkMonth As Date
+        Dim wkDate As Date
+        Dim wkField As String = "fldBirthday"
+        Dim wkIcon As Integer = 1
+        Dim wkRow_AL As Resco.Controls.Row
+
+        If swCurrSection = Form_Viewmode.AdvL_Anniversary Then
+            wkField = "fldAnniversary"
+            wkIcon = 2
+        End If
+        If FromSelDate = True Then
+            wkFirst = wkSelDate.Date
+            wkLast = wkFirst.AddMonths(1)
+        Else
+            wkFirst = New Date(wkSelDate.Year, wkSelDate.Month, 1)
+            wkLast = wkFirst.AddMonths(1).AddDays(-1)
+        End If
+
+        advL_Birthdays.DataRows.Clear()
+        wkMonth = New Date(wkFirst.Year, wkFirst.Month, 1)
+        Do While wkMonth <= wkLast
+            wkRow_AL = New Resco.Controls.Row(0, 0, 1)
+            wkRow_AL.Item(0) = Format(wkMonth, "MMMM yyyy")
+            advL_Birthdays.DataRows.Add(wkRow_AL)
+            ' The event falls on the date's day and month in the year shown; AddYears moves 29
+            ' February to the 28th in other years.
+            Dim wkDays As New ArrayList
+            Dim wkEvents As New ArrayList
+            For Each wkRow In dset.Tables("tblContacts").Rows
+                If Not TypeOf (wkRow(wkField)) Is DBNull Then
+                    If wkRow(wkField) <> CDate(Nothing) Then
+                        wkDate = CDate(wkRow(wkField)).Date.AddYears(wkMonth.Year - CDate(wkRow(wkField)).Year)
+                        If wkDate.Month = wkMonth.Month And wkDate >= wkFirst And wkDate <= wkLast Then
+                            wkDays.Add(wkDate)
+                            wkEvents.Add(wkRow)
+                        End If
+                    End If
+                End If
+            Next
+            Dim wkSorted() As Date = CType(wkDays.ToArray(GetType(Date)), Date())
+            Dim wkSortedRows() As Object = wkEvents.ToArray()
+            Array.Sort(wkSorted, wkSortedRows)
+            For wkIdx As Integer = 0 To wkSorted.GetUpperBound(0)
+                wkRow = wkSortedRows(wkIdx)
+                wkRow_AL = New Resco.Controls.Row(1, 2, 5)
+                wkRow_AL.Item(0) = wkIcon
+                wkRow_AL.Item(1) = wkRow("fldFileAs")
+                wkRow_AL.Item(2) = Format(wkSorted(wkIdx), "Short Date") & " (" & wkSorted(wkIdx).Year - CDate(wkRow(wkField)).Year & ")"
+                If wkRow("fldReminderSet") = True Then
+                    wkRow_AL.Item(3) = 0
+                Else
+                    wkRow_AL.Item(3) = -1
+                End If
+                wkRow_AL.Item(4) = wkRow("fldContID")
+                advL_Birthdays.DataRows.Add(wkRow_AL)
+            Next
+            wkMonth = wkMonth.AddMonths(1)
+        Loop
+    End Sub
+
+    ''' <summary>
     ''' Replaces the list row at CurrRowIndex with an expanded row (template 4, 10 items, ID in item
     ''' 6) or a compact row (template 3, 5 items, ID in item 4). Only the one row is replaced, so
     ''' the row count stays the same.

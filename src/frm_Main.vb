@@ -22,6 +22,11 @@ Partial Public Class frm_Main
     Public daaAll As AdoceDataAdapter
 
     'Status
+    Private Enum Form_Viewmode
+        AdvL_Geburtstage = 0
+        AdvL_Anniversary
+        advL_Contacts
+    End Enum
     Private swCurrSection As Integer = 0
     Private swImportSection As Integer = 0
     ''' <summary>

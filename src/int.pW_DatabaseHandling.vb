@@ -32,7 +32,7 @@ Public Class int_pW_DatabaseHandling
     End Function
 
     Private Function AppPath() As String
-        AppPath = Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetName().CodeBase.ToString())
+        AppPath = Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location)
     End Function
 
     Private Function createDatabase() As Boolean

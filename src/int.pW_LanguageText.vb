@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Reflection
+Namespace int
 Public Class int_pW_LanguageText
     Dim dsetData As DataSet
     Dim strFileName As String
@@ -45,6 +46,7 @@ Public Class int_pW_LanguageText
 
     End Function
     Private Shared Function AppPath() As String
-        AppPath = Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetName().CodeBase.ToString())
+        AppPath = Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location)
     End Function
 End Class
+End Namespace

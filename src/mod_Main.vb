@@ -71,7 +71,7 @@ Module mod_Main
     Public Function AppPath() As String
         Dim l_strPath As String
         l_strPath = System.IO.Path.GetDirectoryName( _
-        System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase.ToString)
+        System.Reflection.Assembly.GetExecutingAssembly.Location)
         Return l_strPath
     End Function
 
