@@ -58,6 +58,11 @@ Namespace OpenNETCF.Windows.Forms
             End Set
         End Property
 
+        ''' <summary>Raises Click as the device's button does, also while a dialog holds the window.</summary>
+        Public Shadows Sub PerformClick()
+            OnClick(EventArgs.Empty)
+        End Sub
+
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             Dim area As Rectangle = ClientRectangle
             e.Graphics.Clear(If(Enabled, BackColor, DisabledBackColor))
@@ -102,6 +107,16 @@ Namespace OpenNETCF.Windows.Forms
             End Get
             Set(ByVal value As DateTimePickerFormat)
                 MyBase.Format = CType(value, System.Windows.Forms.DateTimePickerFormat)
+            End Set
+        End Property
+
+        ''' <summary>Text that is no date, such as the designer's caption, leaves the value as it is.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(ByVal value As String)
+                If IsDate(value) Then MyBase.Text = value
             End Set
         End Property
     End Class
