@@ -648,7 +648,7 @@ Public Class frm_EditCont
         ' swAbort keeps the Closing handler from saving or showing the default-appointment panel.
         Me.swAbort = True
         frmMain.BringToFront()
-        Me.Dispose()
+        Me.Close()
     End Sub
     Private Sub frm_EditCont_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' With swAbort set, the handler only hides the input panel.
