@@ -83,24 +83,17 @@ Public Class EditContactTests
         Assert.Empty(Ui.Sql("SELECT * FROM tblContacts").Rows)
     End Sub
 
-    ''' <summary>Opens the editor of the first listed contact as a click on its expanded row does.</summary>
-    Private Shared Function Edit(ByVal form As frm_Main, ByVal work As Action(Of frm_EditCont), ParamArray replies() As Object) As List(Of String)
-        form.cmdContacts.PerformClick()
-        Ui.Click(form.advL_Birthdays, 0, 0)
-        Return Ui.Answer(Sub() Ui.Click(form.advL_Birthdays, 0, 1), New Object() {New Action(Of Form)(Sub(editor) work(CType(editor, frm_EditCont)))}.Concat(replies).ToArray())
-    End Function
-
     <Fact>
     Public Sub ChangedNamesAndDatesAreSavedOnClosingAndCancelDiscardsThem()
         Dim form As frm_Main = Ui.Reset()
         Dim id As String = Ui.AddContact("Alt", New Date(1970, 5, 3), New Date(1999, 9, 9))
         form.LoadData()
-        Edit(form, Sub(editor)
+        Ui.Edit(form, Sub(editor)
                        editor.txtLastName.Text = "Gone"
                        Ui.Raise(editor, "menIt_Cancel_Click")
                    End Sub)
         Assert.Equal("Alt", Ui.Sql("SELECT fldLastName FROM tblContacts").Rows(0)(0))
-        Edit(form, Sub(editor)
+        Ui.Edit(form, Sub(editor)
                        Assert.Equal("5/3/1970", editor.txtBirthday.Text)
                        editor.txtLastName.Text = "Neuer"
                        editor.chkAnni.Checked = False
@@ -117,7 +110,7 @@ Public Class EditContactTests
         Dim form As frm_Main = Ui.Reset()
         Ui.AddContact("Link", New Date(1970, 5, 3))
         form.LoadData()
-        Dim seen As List(Of String) = Edit(form, Sub(editor)
+        Dim seen As List(Of String) = Ui.Edit(form, Sub(editor)
                                                      Assert.False(editor.cmdOpenInOutlook.Enabled)
                                                      editor.chkOutlook.Checked = True
                                                      editor.cmdOpenInOutlook.PerformClick()
@@ -126,7 +119,7 @@ Public Class EditContactTests
         Dim device As XElement = Ui.PocketOutlookFile().Element("Contact")
         Assert.Equal("Link, Max", device.Attribute("FileAs").Value)
         Assert.Equal(device.Attribute("ItemId").Value, Ui.Sql("SELECT fldOID FROM tblContacts").Rows(0)(0))
-        seen = Edit(form, Sub(editor)
+        seen = Ui.Edit(form, Sub(editor)
                               Assert.False(editor.chkOutlook.Enabled)
                               editor.txtFirstName.Text = "Mara"
                               editor.cmdOpenInOutlook.PerformClick()
@@ -140,9 +133,9 @@ Public Class EditContactTests
         Dim form As frm_Main = Ui.Reset()
         Ui.AddContact("Lost", New Date(1970, 5, 3), outlookId:="42")
         form.LoadData()
-        Dim seen As List(Of String) = Edit(form, Sub(editor) editor.cmdOpenInOutlook.PerformClick(), "Yes")
+        Dim seen As List(Of String) = Ui.Edit(form, Sub(editor) editor.cmdOpenInOutlook.PerformClick(), "Yes")
         Assert.Equal("The contact is no longer in Pocket Outlook. Create it again?", seen(1))
-        seen = Edit(form, Sub(editor) editor.cmdOpenInOutlook.PerformClick())
+        seen = Ui.Edit(form, Sub(editor) editor.cmdOpenInOutlook.PerformClick())
         Assert.Equal("Lost, Max", Ui.PocketOutlookFile().Element("Contact").Attribute("FileAs").Value)
     End Sub
 End Class

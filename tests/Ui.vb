@@ -107,6 +107,13 @@ Public Module Ui
         Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(target)
     End Function
 
+    ''' <summary>Opens the editor of the first listed contact as a click on its expanded row does.</summary>
+    Public Function Edit(ByVal form As frm_Main, ByVal work As Action(Of frm_EditCont), ParamArray replies() As Object) As List(Of String)
+        form.cmdContacts.PerformClick()
+        Ui.Click(form.advL_Birthdays, 0, 0)
+        Return Ui.Answer(Sub() Ui.Click(form.advL_Birthdays, 0, 1), New Object() {New Action(Of Form)(Sub(editor) work(CType(editor, frm_EditCont)))}.Concat(replies).ToArray())
+    End Function
+
     ''' <summary>
     ''' Runs a step. Each modal window it opens takes the next reply: a String is the button of a
     ''' message box to press, an Action(Of Form) works in another window. Without a reply a message
@@ -119,11 +126,17 @@ Public Module Ui
         Return seen
     End Function
 
+    Private depth As Integer
+
     Private Sub Answer(ByVal action As Action, ByVal pending As Queue(Of Object), ByVal seen As List(Of String))
+        depth += 1
+        Dim level As Integer = depth
         Dim handled As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick,
             Sub()
+                ' Only the innermost step answers.
+                If level <> depth Then Return
                 Dim window As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f))
                 If window Is Nothing Then Return
                 handled.Add(window)
@@ -146,6 +159,7 @@ Public Module Ui
             Application.DoEvents()
         Finally
             timer.Dispose()
+            depth -= 1
         End Try
     End Sub
 End Module
