@@ -97,9 +97,10 @@ Public Module Ui
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Calls a private handler of a form, as its control's event does.</summary>
+    ''' <summary>Calls a private handler or method of a form, as its control's event does.</summary>
     Public Sub Raise(ByVal target As Object, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)
-        target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, {target, If(e, EventArgs.Empty)})
+        Dim method As MethodInfo = target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
+        method.Invoke(target, If(method.GetParameters().Length = 0, Nothing, {target, If(e, EventArgs.Empty)}))
         Application.DoEvents()
     End Sub
 
