@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Reflection
+' A namespace of its own, so that in the forms the name means mod_Main's instance of the class.
 Namespace int
 Public Class int_pW_LanguageText
     Dim dsetData As DataSet
