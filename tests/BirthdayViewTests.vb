@@ -12,14 +12,14 @@ Public Class BirthdayViewTests
     Public Sub TodayShowsTheComingMonthUnderMonthHeaders()
         Dim form As frm_Main = Ui.Reset()
         Dim today As Date = Date.Today
-        Dim now As String = Ui.AddContact("Now", today.AddYears(-30))
+        Dim now As String = Ui.AddContact("Now", today.AddYears(-28))
         Dim soon As String = Ui.AddContact("Soon", today.AddDays(10).AddYears(-40), reminderSet:=True)
-        Ui.AddContact("Later", today.AddMonths(3).AddYears(-50))
+        Ui.AddContact("Later", today.AddMonths(3).AddYears(-48))
         form.LoadData()
         form.cmdAdvL_Today.PerformClick()
         Dim rows As List(Of String) = Ui.Rows(form.advL_Birthdays)
         Assert.Equal(Header(today), rows(0))
-        Assert.Equal(EventRow(today, "Now", 30, -1, now), rows(1))
+        Assert.Equal(EventRow(today, "Now", 28, -1, now), rows(1))
         Assert.True(rows.IndexOf(EventRow(today.AddDays(10), "Soon", 40, 0, soon)) > rows.IndexOf(Header(today.AddDays(10))))
         Assert.Equal(Header(today.AddMonths(1)), rows.Last(Function(row) Not row.Contains("|")))
         Assert.DoesNotContain(rows, Function(row) row.Contains("Later"))
@@ -30,14 +30,14 @@ Public Class BirthdayViewTests
     Public Sub MonthButtonsShowWholeCalendarMonths()
         Dim form As frm_Main = Ui.Reset()
         Dim today As Date = Date.Today
-        Dim later As String = Ui.AddContact("Later", today.AddMonths(3).AddYears(-50))
+        Dim later As String = Ui.AddContact("Later", today.AddMonths(3).AddYears(-48))
         Dim first As String = Ui.AddContact("First", New Date(today.Year - 20, today.Month, 1), New Date(2001, 1, 1))
         form.LoadData()
         form.cmdBirthdays.PerformClick()
         For i As Integer = 1 To 3
             form.cmdAdvL_MonthUp.PerformClick()
         Next
-        Assert.Equal({Header(today.AddMonths(3)), EventRow(today.AddMonths(3), "Later", 50, -1, later)}, Ui.Rows(form.advL_Birthdays))
+        Assert.Equal({Header(today.AddMonths(3)), EventRow(today.AddMonths(3), "Later", 48, -1, later)}, Ui.Rows(form.advL_Birthdays))
         Assert.Equal(Format(today.AddMonths(3), "MMM yyyy"), form.cmdAdvL_MonthSelect.Text)
         For i As Integer = 1 To 3
             form.cmdAdvL_MonthDown.PerformClick()
