@@ -62,7 +62,7 @@ Public Class BirthdayViewTests
     <Fact>
     Public Sub EditIconOfTheSelectedRowOpensTheContact()
         Dim form As frm_Main = Ui.Reset()
-        Ui.AddContact("Open", Date.Today.AddYears(-30))
+        Ui.AddContact("Open", Date.Today.AddYears(-28))
         form.LoadData()
         form.cmdAdvL_Today.PerformClick()
         Ui.Click(form.advL_Birthdays, 1, 1)
