@@ -104,9 +104,6 @@ Public Module Ui
         Application.DoEvents()
     End Sub
 
-    Public Function Field(ByVal target As Object, ByVal name As String) As Object
-        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(target)
-    End Function
 
     ''' <summary>Opens the editor of the first listed contact as a click on its expanded row does.</summary>
     Public Function Edit(ByVal form As frm_Main, ByVal work As Action(Of frm_EditCont), ParamArray replies() As Object) As List(Of String)
