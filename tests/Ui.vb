@@ -104,7 +104,6 @@ Public Module Ui
         Application.DoEvents()
     End Sub
 
-
     ''' <summary>Opens the editor of the first listed contact as a click on its expanded row does.</summary>
     Public Function Edit(ByVal form As frm_Main, ByVal work As Action(Of frm_EditCont), ParamArray replies() As Object) As List(Of String)
         form.cmdContacts.PerformClick()
