@@ -14,8 +14,8 @@ Public Class cls_PO
                 Dim appt As Appointment = CType(PimItem.FromItemId(New ItemId(CInt(ItemID))), Appointment)
                 Return appt
             Case PimType.Contact
-                Dim tsk As Task = CType(PimItem.FromItemId(New ItemId(CInt(ItemID))), Task)
-                Return tsk
+                Dim cont As Contact = CType(PimItem.FromItemId(New ItemId(CInt(ItemID))), Contact)
+                Return cont
         End Select
     End Function
     ''' <summary>

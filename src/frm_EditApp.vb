@@ -790,9 +790,10 @@ Public Class frm_EditApp
                             If rdioYearly.Checked = True Then
                                 _app.RecurrencePattern.RecurrenceType = RecurrenceType.Yearly
                                 _app.RecurrencePattern.PatternStartDate = currStartTime
-                                _app.RecurrencePattern.NoEndDate = True
                                 _app.RecurrencePattern.PatternStartDate = currStartTime
                                 _app.RecurrencePattern.PatternEndDate = currEndTime
+                                ' Set after the end date, which would otherwise end the series.
+                                _app.RecurrencePattern.NoEndDate = True
                                 _app.RecurrencePattern.MonthOfYear = CType(currStartTime.Month, InTheHand.WindowsMobile.PocketOutlook.Month)
                                 ' Yearly repetition follows the month and day of the start. A
                                 ' start on the 14th of the third month repeats every year on the
@@ -883,9 +884,10 @@ Public Class frm_EditApp
                             If rdioYearly.Checked = True Then
                                 _app.RecurrencePattern.RecurrenceType = RecurrenceType.Yearly
                                 _app.RecurrencePattern.PatternStartDate = currStartTime
-                                _app.RecurrencePattern.NoEndDate = True
                                 _app.RecurrencePattern.PatternStartDate = currStartTime
                                 _app.RecurrencePattern.PatternEndDate = currEndTime
+                                ' Set after the end date, which would otherwise end the series.
+                                _app.RecurrencePattern.NoEndDate = True
                                 _app.RecurrencePattern.MonthOfYear = CType(currStartTime.Month, InTheHand.WindowsMobile.PocketOutlook.Month)
                                 _app.RecurrencePattern.DayOfMonth = currStartTime.Day
                             End If
@@ -1026,17 +1028,17 @@ Public Class frm_EditApp
             If _app.ReminderSet = True Then
                 chBxReminder.Checked = True
                 currReminderSpan = TimeSpan.FromMinutes(_app.ReminderMinutesBeforeStart)
-                ' The largest non-zero unit is shown: 2880 minutes shows 2 days and 60 shows 1
-                ' hour, while zero shows 15 minutes. Setting SelectedIndex refills the number
-                ' list.
-                If currReminderSpan.Days > 0 Then
+                ' The largest unit that holds the whole span is shown: 2880 minutes shows 2 days,
+                ' 2160 shows 36 hours and 90 shows 90 minutes, while zero shows 15 minutes.
+                ' Setting SelectedIndex refills the number list.
+                If currReminderSpan.Days > 0 And currReminderSpan.TotalMinutes Mod 1440 = 0 Then
                     txtTimeSpanInt.Text = currReminderSpan.Days
                     cBxTimeSpanType.SelectedIndex = 2
-                ElseIf currReminderSpan.Hours > 0 Then
-                    txtTimeSpanInt.Text = currReminderSpan.Hours
+                ElseIf currReminderSpan.TotalHours >= 1 And currReminderSpan.TotalMinutes Mod 60 = 0 Then
+                    txtTimeSpanInt.Text = currReminderSpan.TotalHours
                     cBxTimeSpanType.SelectedIndex = 1
-                ElseIf currReminderSpan.Minutes > 0 Then
-                    txtTimeSpanInt.Text = currReminderSpan.Minutes
+                ElseIf currReminderSpan.TotalMinutes > 0 Then
+                    txtTimeSpanInt.Text = currReminderSpan.TotalMinutes
                     cBxTimeSpanType.SelectedIndex = 0
                 Else
                     txtTimeSpanInt.Text = 15

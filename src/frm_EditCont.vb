@@ -704,6 +704,9 @@ Public Class frm_EditCont
                     ' Default appointments are made only after the panel was confirmed and at
                     ' least one of its boxes was checked.
                     If Me.swMakeDefault AndAlso (Me.chBxDefAppAnniversary.Checked Or Me.chBxDefAppBirthday.Checked) Then
+                        ' Edit_Contact reloads the appointment IDs from the new row, which has
+                        ' none yet, so it runs before the new IDs are put into chkBirth and chkAnni.
+                        Edit_Contact(frmMain.swCurrContID)
                         If Me.chBxDefAppBirthday.Checked Then
                             Me.chkBirth.Text = MakeDefaultAppBDay(frmMain.swCurrContID)
                         End If
@@ -712,7 +715,6 @@ Public Class frm_EditCont
                         End If
                         ' The list is reloaded before the second SaveCont, so fldReminderSet is
                         ' written as True now that the contact has appointments.
-                        Edit_Contact(frmMain.swCurrContID)
                         LoadAppointments(frmMain.swCurrContID)
                         SaveCont()
                     End If
@@ -1308,9 +1310,10 @@ Public Class frm_EditCont
             tempAppAnni.Start = tempDate
             tempAppAnni.End = tempDate
             tempRecurr.PatternStartDate = tempDate
-            tempRecurr.NoEndDate = True
             tempRecurr.PatternStartDate = tempDate
             tempRecurr.PatternEndDate = tempDate
+            ' Set after the end date, which would otherwise end the series.
+            tempRecurr.NoEndDate = True
             tempRecurr.MonthOfYear = CType(tempDate.Month, Month)
             tempRecurr.DayOfMonth = tempDate.Day
             tempAppAnni.ReminderSet = True

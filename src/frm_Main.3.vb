@@ -397,6 +397,7 @@ Partial Public Class frm_Main
                     Cursor.Current = Cursors.WaitCursor
                     Dim mFrmColorSel As New frm_pWColorSelector(AppPath() & "\int_colorcfg.xml")
                     mFrmColorSel.ShowDialog()
+                    mFrmColorSel.Dispose()
                     ' Re-reads the configuration file so whatever the selector saved takes effect
                     ' on this form.
                     Call SetColorConfig()
@@ -439,6 +440,7 @@ Partial Public Class frm_Main
                 Case 0 ' Übersicht
                     Dim wkFrmHelp As New frm_Overview
                     wkFrmHelp.ShowDialog()
+                    wkFrmHelp.Dispose()
 
                 Case 1 ' Info
                     ' frm_Info is shown modeless, so this handler returns at once, and the wait

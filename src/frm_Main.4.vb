@@ -105,9 +105,12 @@ Partial Public Class frm_Main
                                 Try
                                     ' Select returns an empty array when no row has this calendar
                                     ' item id, so indexing (0) throws and the Catch below adds a
-                                    ' new row. Any other exception in this Try also ends up in
-                                    ' that branch.
+                                    ' new row. Any other exception in this Try is passed on by
+                                    ' that branch, so the date is skipped.
                                     drMyAppointment = dset.Tables("tblAppointments").Select("fldAppOID = '" & selectedAppointment.ItemId.ToString & "'")(0)
+                                    ' A row that another contact still points at, such as the first
+                                    ' of two contacts with the same date, stays with that contact.
+                                    If dset.Tables("tblContacts").Select("fldContID <> '" & drMyContact.Item("fldContID") & "' AND (fldBDayAppID = '" & drMyAppointment.Item("fldEventID") & "' OR fldAnniAppID = '" & drMyAppointment.Item("fldEventID") & "')").Length > 0 Then Throw New InvalidOperationException()
                                     'Appointment exists - set values
                                     drMyAppointment.Item("fldContID") = drMyContact.Item("fldContID")
                                     drMyAppointment.Item("fldText") = selectedAppointment.Subject
@@ -116,6 +119,7 @@ Partial Public Class frm_Main
                                     strEventID = drMyAppointment.Item("fldEventID")
                                     adptAppointments.Update(dset, "tblAppointments")
                                 Catch ex As Exception
+                                    If dset.Tables("tblAppointments").Select("fldAppOID = '" & selectedAppointment.ItemId.ToString & "'").Length > 0 Then Throw
                                     drMyAppointment = dset.Tables("tblAppointments").NewRow
                                     ' A new link row gets a fresh GUID as its event id, which the
                                     ' contact then stores.
@@ -156,12 +160,14 @@ Partial Public Class frm_Main
                                 Dim strEventID As String
                                 Try
                                     drMyAppointment = dset.Tables("tblAppointments").Select("fldAppOID = '" & selectedAppointment.ItemId.ToString & "'")(0)
+                                    If dset.Tables("tblContacts").Select("fldContID <> '" & drMyContact.Item("fldContID") & "' AND (fldBDayAppID = '" & drMyAppointment.Item("fldEventID") & "' OR fldAnniAppID = '" & drMyAppointment.Item("fldEventID") & "')").Length > 0 Then Throw New InvalidOperationException()
                                     'Appointment exists - set values
                                     drMyAppointment.Item("fldContID") = drMyContact.Item("fldContID")
                                     drMyAppointment.Item("fldText") = selectedAppointment.Subject
                                     strEventID = drMyAppointment.Item("fldEventID")
                                     adptAppointments.Update(dset, "tblAppointments")
                                 Catch ex As Exception
+                                    If dset.Tables("tblAppointments").Select("fldAppOID = '" & selectedAppointment.ItemId.ToString & "'").Length > 0 Then Throw
                                     drMyAppointment = dset.Tables("tblAppointments").NewRow
                                     'adding a new entry is more complicated, 
                                     strEventID = DBaseHandling.GetGuid()

@@ -683,6 +683,7 @@ Partial Public Class frm_Main
                         .Delete()
                         .MoveNext()
                     Loop
+                    .Close()
                 End With
             End If
             wkRows = dset.Tables("tblContacts").Select("fldContID = '" & ContID & "'")
@@ -709,6 +710,7 @@ Partial Public Class frm_Main
                       LockType.LockOptimistic)
                 .MoveFirst()
                 .Delete()
+                .Close()
             End With
             recset = Nothing               'recset schliessen
             wkDataRow.Delete()

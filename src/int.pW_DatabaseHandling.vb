@@ -73,7 +73,8 @@ Public Class int_pW_DatabaseHandling
                 conDatabase.Open(strConnectionPath)
                 Return True
             Catch ex As Exception
-                ' A failed open is reported only through the False result.
+                ' A failed open is shown, as the constructor's summary says, and gives False.
+                MessageBox.Show(ex.Message())
                 Return False
             End Try
         ElseIf boolStatus = False Then

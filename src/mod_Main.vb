@@ -36,7 +36,7 @@ Module mod_Main
 #End Region
 
     Sub main()
-        If intConDatabase.State = ConnectionState.Open Then
+        If intConDatabase IsNot Nothing AndAlso intConDatabase.State = ConnectionState.Open Then
             Application.Run(frmMain)
             Application.DoEvents()
             frmMain.clsPO.Dispose()
@@ -65,6 +65,9 @@ Module mod_Main
         attr.SetColorKey(c, c)
         Dim rcDest As New System.Drawing.Rectangle(0, 0, bmp.width, bmp.height)
         gr.DrawImage(bmp, rcDest, 0, 0, bmp.width, bmp.height, System.Drawing.GraphicsUnit.Pixel, attr)
+        attr.Dispose()
+        b.Dispose()
+        gr.Dispose()
         Return FakeBMP
     End Function
 

@@ -32,7 +32,7 @@ Namespace InTheHand.WindowsMobile.PocketOutlook
                 Return items
             End If
             For Each element As XElement In XDocument.Load(FileName).Root.Elements()
-                Dim item As PimItem = If(element.Name = "Contact", CType(New Contact, PimItem), If(element.Name = "Task", New Task, New Appointment))
+                Dim item As PimItem = If(element.Name = "Contact", CType(New Contact, PimItem), New Appointment)
                 item.Load(element)
                 items.Add(item)
             Next
@@ -143,19 +143,6 @@ Namespace InTheHand.WindowsMobile.PocketOutlook
         End Sub
     End Class
 
-    Public Class Task
-        Inherits PimItem
-        Public Property Subject As String = ""
-
-        Friend Overrides Function Fields() As Dictionary(Of String, Object)
-            Return New Dictionary(Of String, Object) From {{"Subject", Subject}}
-        End Function
-
-        Friend Overrides Sub LoadFields(ByVal element As XElement)
-            Subject = Text(element, "Subject")
-        End Sub
-    End Class
-
     Public Enum RecurrenceType
         NoRecurrence = -1
         Yearly = 5
@@ -187,7 +174,19 @@ Namespace InTheHand.WindowsMobile.PocketOutlook
     Public Class Recurrence
         Public Property RecurrenceType As RecurrenceType = RecurrenceType.NoRecurrence
         Public Property PatternStartDate As Date
+        Private endDate As Date
+
+        ''' <summary>A series given an end date no longer runs without end.</summary>
         Public Property PatternEndDate As Date
+            Get
+                Return endDate
+            End Get
+            Set(ByVal value As Date)
+                endDate = value
+                NoEndDate = False
+            End Set
+        End Property
+
         Public Property PatternStartTime As Date
         Public Property NoEndDate As Boolean
         Public Property MonthOfYear As Month
@@ -223,7 +222,7 @@ Namespace InTheHand.WindowsMobile.PocketOutlook
 
         Friend Overrides Function Fields() As Dictionary(Of String, Object)
             Return New Dictionary(Of String, Object) From {{"Subject", Subject}, {"Location", Location}, {"Start", Start}, {"End", [End]}, {"AllDayEvent", AllDayEvent},
-                {"Recurrence", RecurrencePattern.RecurrenceType}, {"ReminderSet", ReminderSet}, {"ReminderMinutesBeforeStart", ReminderMinutesBeforeStart}, {"Categories", Categories}}
+                {"Recurrence", RecurrencePattern.RecurrenceType}, {"NoEndDate", RecurrencePattern.NoEndDate}, {"ReminderSet", ReminderSet}, {"ReminderMinutesBeforeStart", ReminderMinutesBeforeStart}, {"Categories", Categories}}
         End Function
 
         Friend Overrides Sub LoadFields(ByVal element As XElement)
@@ -233,6 +232,7 @@ Namespace InTheHand.WindowsMobile.PocketOutlook
             [End] = DateValue(element, "End")
             AllDayEvent = Text(element, "AllDayEvent") = "true"
             If Text(element, "Recurrence") = "Yearly" Then RecurrencePattern.RecurrenceType = RecurrenceType.Yearly
+            RecurrencePattern.NoEndDate = Text(element, "NoEndDate") = "true"
             ReminderSet = Text(element, "ReminderSet") = "true"
             ReminderMinutesBeforeStart = CInt(Val(Text(element, "ReminderMinutesBeforeStart")))
             Categories = Text(element, "Categories")

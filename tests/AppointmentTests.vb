@@ -100,6 +100,7 @@ Public Class AppointmentTests
         Assert.Equal("2027-03-10T11:00:00", made.Attribute("End").Value)
         Assert.Equal("2880", made.Attribute("ReminderMinutesBeforeStart").Value)
         Assert.Equal("Yearly", made.Attribute("Recurrence").Value)
+        Assert.Equal("true", made.Attribute("NoEndDate").Value)
         Assert.Equal(made.Attribute("ItemId").Value, Ui.Sql("SELECT fldAppOID FROM tblAppointments WHERE fldText = 'Dinner'").Rows(0)(0))
         Assert.Equal(True, Ui.Sql("SELECT fldReminderSet FROM tblContacts").Rows(0)(0))
     End Sub
@@ -108,6 +109,7 @@ Public Class AppointmentTests
     Public Sub OpenInPocketOutlookSavesFirstEditingUpdatesAndCancelDiscards()
         Dim id As String = Nothing
         Dim form As frm_Main = Setup(id)
+        IO.File.WriteAllText(IO.Path.Combine(Ui.Folder, "PocketOutlook.xml"), "<PocketOutlook>" & Device.Replace("10080", "2160") & "</PocketOutlook>")
         Dim loaded As String = Nothing
         Dim seen As List(Of String) = Ui.Edit(form, Sub(editor)
                                                         editor.cmdNewApp.PerformClick()
@@ -132,5 +134,8 @@ Public Class AppointmentTests
         Dim subjects As String() = Ui.PocketOutlookFile().Elements().Select(Function(item) item.Attribute("Subject").Value).ToArray()
         Assert.Equal({"Call back", "Call"}, subjects)
         Assert.Equal("Call back", Ui.Sql("SELECT fldText FROM tblAppointments WHERE fldAppOID = '5'").Rows(0)(0))
+        ' The reminder of one day and twelve hours and the endless yearly series are kept.
+        Dim edited As XElement = Ui.PocketOutlookFile().Elements().First()
+        Assert.Equal({"2160", "true"}, {edited.Attribute("ReminderMinutesBeforeStart").Value, edited.Attribute("NoEndDate").Value})
     End Sub
 End Class

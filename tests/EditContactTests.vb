@@ -14,7 +14,7 @@ Public Class EditContactTests
     End Sub
 
     <Fact>
-    Public Sub NewContactIsSavedToPocketOutlookWithItsYearlyBirthdayAppointment()
+    Public Sub NewContactIsSavedToPocketOutlookWithItsYearlyDefaultAppointments()
         Dim form As frm_Main = Ui.Reset()
         Dim editor As frm_EditCont = NewContact(form)
         editor.txtLastName.Text = "Neu"
@@ -22,12 +22,15 @@ Public Class EditContactTests
         PickBirthday(editor, New Date(1985, 12, 20))
         Assert.Equal("12/20/1985", editor.txtBirthday.Text)
         Assert.True(editor.chkBirth.Checked)
+        Ui.Raise(editor, "txtAnniversary_GotFocus")
+        editor.dtPickerAnni.Value = New Date(2010, 7, 1)
         editor.chkOutlook.Checked = True
         editor.Close()
         Assert.True(editor.pnlDefApp.Visible)
         Assert.True(editor.chBxDefAppBirthday.Enabled)
-        Assert.False(editor.chBxDefAppAnniversary.Enabled)
+        Assert.True(editor.chBxDefAppAnniversary.Enabled)
         editor.chBxDefAppBirthday.Checked = True
+        editor.chBxDefAppAnniversary.Checked = True
         editor.cmdDefAppSubmit.PerformClick()
         Assert.True(editor.IsDisposed)
 
@@ -35,7 +38,7 @@ Public Class EditContactTests
         Assert.Equal("Neu, Nora", saved("fldFileAs"))
         Assert.Equal(New Date(1985, 12, 20), saved("fldBirthday"))
         Assert.Equal(True, saved("fldReminderSet"))
-        Dim appointment As DataRow = Ui.Sql("SELECT * FROM tblAppointments").Rows(0)
+        Dim appointment As DataRow = Ui.Sql("SELECT * FROM tblAppointments WHERE fldText LIKE 'Birthday%'").Rows(0)
         Assert.Equal(saved("fldContID"), appointment("fldContID"))
         Dim device As XElement = Ui.PocketOutlookFile()
         Assert.Equal(saved("fldOID"), device.Element("Contact").Attribute("ItemId").Value)
@@ -46,6 +49,9 @@ Public Class EditContactTests
         Assert.Equal("1985-12-20T08:00:00", reminder.Attribute("Start").Value)
         Assert.Equal("Yearly", reminder.Attribute("Recurrence").Value)
         Assert.Equal("10080", reminder.Attribute("ReminderMinutesBeforeStart").Value)
+        Dim anniversary As XElement = device.Elements("Appointment").Last()
+        Assert.Equal({"Anniversary of Neu, Nora", "2010-07-01T08:00:00", "true"}, {anniversary.Attribute("Subject").Value, anniversary.Attribute("Start").Value, anniversary.Attribute("NoEndDate").Value})
+        Assert.Equal({appointment("fldEventID"), Ui.Sql("SELECT fldEventID FROM tblAppointments WHERE fldText LIKE 'Anniversary%'").Rows(0)(0)}, {saved("fldBDayAppID"), saved("fldAnniAppID")})
 
         Assert.Equal(form.swCurrIdxAdvCont, form.advL_Birthdays.DataRows.IndexOf(form.advL_Birthdays.DataRows.Single(Function(row) row.TemplateIndex = 4)))
         Assert.Equal("Neu, Nora", form.advL_Birthdays.DataRows(form.swCurrIdxAdvCont)(0))

@@ -11,17 +11,19 @@ Public Class ImportTests
     Public Sub ImportAddsAndUpdatesContactsThenContinueLinksTheirAppointments()
         Dim form As frm_Main = Ui.Reset("<Contact ItemId=""1"" FirstName=""Anna"" LastName=""Berg"" FileAs=""Berg, Anna"" Birthday=""1980-05-03"" />" &
                                         "<Contact ItemId=""2"" FirstName=""Carl"" LastName=""Dahl"" FileAs=""Dahl, Carl"" Anniversary=""2005-06-18"" />" &
-                                        "<Appointment ItemId=""3"" Subject=""Wedding day"" Start=""2005-06-18T08:00:00"" />")
+                                        "<Appointment ItemId=""3"" Subject=""Wedding day"" Start=""2005-06-18T08:00:00"" />" &
+                                        "<Contact ItemId=""4"" FirstName=""Eva"" LastName=""Ek"" FileAs=""Ek, Eva"" Birthday=""2005-06-18"" />")
         Dim known As String = Ui.AddContact("Old", New Date(1970, 1, 1), outlookId:="1")
         form.LoadData()
         OpenImport(form)
         form.cmdImpStart.PerformClick()
-        Assert.Equal("2 contacts imported.", form.lbl_Descr_Contactimport.Text)
+        Assert.Equal("3 contacts imported.", form.lbl_Descr_Contactimport.Text)
         Assert.True(form.cmdConfirmImport.Visible)
         Dim contacts As DataTable = Ui.Sql("SELECT * FROM tblContacts ORDER BY fldOID")
         Assert.Equal({known, "Berg, Anna", "1"}, {contacts.Rows(0)("fldContID"), contacts.Rows(0)("fldFileAs"), contacts.Rows(0)("fldOID")})
         Assert.Equal(New Date(1980, 5, 3), contacts.Rows(0)("fldBirthday"))
         Assert.Equal("Dahl, Carl", contacts.Rows(1)("fldFileAs"))
+        Assert.Equal("Berg, Anna", CType(form.clsPO.LoadOneItem(PimType.Contact, "1"), InTheHand.WindowsMobile.PocketOutlook.Contact).FileAs)
         form.cmdConfirmImport.PerformClick()
         form.cmdImpStart.PerformClick()
         Assert.False(form.pnlImport.Visible)
@@ -31,6 +33,8 @@ Public Class ImportTests
         Dim carl As DataRow = Ui.Sql("SELECT * FROM tblContacts WHERE fldOID = '2'").Rows(0)
         Assert.Equal(link("fldEventID"), carl("fldAnniAppID"))
         Assert.Equal(True, carl("fldReminderSet"))
+        ' Eva's birthday falls on the same day, and the link stays Carl's.
+        Assert.Equal("", Ui.Sql("SELECT fldBDayAppID FROM tblContacts WHERE fldOID = '4'").Rows(0)(0).ToString())
         Assert.Equal(False, Ui.Sql("SELECT fldReminderSet FROM tblContacts WHERE fldOID = '1'").Rows(0)(0))
     End Sub
 
