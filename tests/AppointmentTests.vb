@@ -1,4 +1,4 @@
-''' <summary>Jobs 10 and 11: a contact's appointments and the appointment editor.</summary>
+''' <summary>A contact's appointments and the appointment editor.</summary>
 Public Class AppointmentTests
     Private Const Device As String = "<Appointment ItemId=""5"" Subject=""Birthday of Appo, Max"" Start=""2026-12-20T08:00:00"" End=""2026-12-20T08:00:00"" AllDayEvent=""true"" Recurrence=""Yearly"" ReminderSet=""true"" ReminderMinutesBeforeStart=""10080"" />"
 

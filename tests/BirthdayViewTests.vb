@@ -1,4 +1,4 @@
-''' <summary>Jobs 2 to 4: the coming birthdays, month by month, and opening a contact from them.</summary>
+''' <summary>The coming birthdays, month by month, and opening a contact from them.</summary>
 Public Class BirthdayViewTests
     Private Shared Function Header(ByVal day As Date) As String
         Return Format(day, "MMMM yyyy")

@@ -1,4 +1,4 @@
-''' <summary>Jobs 5 to 7: the contact list, its sort keys, a contact's details and deleting it.</summary>
+''' <summary>The contact list, its sort keys, a contact's details and deleting it.</summary>
 Public Class ContactListTests
     Private Shared Function Names(ByVal form As frm_Main) As String()
         Return form.advL_Birthdays.DataRows.Select(Function(row) CStr(row(0))).ToArray()

@@ -1,4 +1,4 @@
-''' <summary>Jobs 8 and 9: a new contact with its default appointments, and editing a contact.</summary>
+''' <summary>A new contact with its default appointments, and editing a contact.</summary>
 Public Class EditContactTests
     Private Shared Function NewContact(ByVal form As frm_Main) As frm_EditCont
         form.cmdAddContMenu.PerformClick()

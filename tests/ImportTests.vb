@@ -1,4 +1,4 @@
-''' <summary>Job 12: the import from Pocket Outlook and the appointment search after it.</summary>
+''' <summary>The import from Pocket Outlook and the appointment search after it.</summary>
 Public Class ImportTests
     Private Shared Sub OpenImport(ByVal form As frm_Main)
         form.sysMenuFile.PerformClick()

@@ -1,4 +1,4 @@
-''' <summary>Job 1: the start, and the language and database rules it rests on.</summary>
+''' <summary>The start, and the language and database rules it rests on.</summary>
 Public Class StartTests
     <Fact>
     Public Sub FirstRunMakesTheDatabaseAndShowsTheOverviewOnce()

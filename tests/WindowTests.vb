@@ -1,4 +1,4 @@
-''' <summary>Jobs 13 to 18: colours, overview, info, quit, the menus and the layouts.</summary>
+''' <summary>Colours, overview, info, quit, the menus and the layouts.</summary>
 Public Class WindowTests
     Private Shared Function Colors(ByVal form As frm_Main, ByVal button As String, ByVal swatch As Color) As List(Of String)
         form.sysMenuFile.PerformClick()
