@@ -8,7 +8,6 @@ Imports Resco.Controls.AdvancedList
 Imports InTheHand.Data.Adoce
 Imports InTheHand.AdoceNet
 Imports InTheHand.WindowsMobile.PocketOutlook
-Imports myBirthdays.OpenNETCF.Windows.Forms
 Imports OpenNETCF.ComponentModel
 
 Partial Public Class frm_Main
@@ -166,7 +165,7 @@ Partial Public Class frm_Main
         'Get birthdate for that contact
         RowItems = dset.Tables("tblContacts").Select("fldContID = '" & ContID & "'")
         ' ContID must exist in tblContacts. An empty result makes RowItems(0) throw.
-        wkDataRow = CType(RowItems(0), DataRow)
+        wkDataRow = RowItems(0)
 
         If Expand = True Then                       'Expand - Add  lines below
             wkRow_AL = New Resco.Controls.Row(4, 4, 10)
@@ -284,13 +283,10 @@ Partial Public Class frm_Main
     End Sub
 
     Private Sub cmdAdvL_Today_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdvL_Today.Click
-        Dim wkDate As Date
-
         If advL_MenuSys.Visible = True Then                 'Top-Menu visible?
             advL_MenuSys.Visible = False
         End If
-        wkDate = Date.Today     'Today
-        wkSelDate = wkDate
+        wkSelDate = Date.Today     'Today
         cmdAdvL_MonthSelect.Text = Format(wkSelDate, "MMM yyyy")
 
         ShowEventsInRange(True)
@@ -299,11 +295,6 @@ Partial Public Class frm_Main
 
     Private Sub advL_Birthdays_CellClick(ByVal sender As Object, ByVal e As Resco.Controls.CellEventArgs) Handles advL_Birthdays.CellClick
         Dim w_Form_EditCont As frm_EditCont
-        Dim wkBounds As Rectangle
-        Dim wkTextOut As String
-        Dim wkImageIndex As Integer
-        Dim wkTemplateEdit As Resco.Controls.Template
-        Dim mySize As Size
 
         advL_Birthdays.SelectedRow = e.DataRow
         Select Case swCurrSection
@@ -366,7 +357,7 @@ Partial Public Class frm_Main
                         Dim wkRows() As DataRow
                         Dim wkDataRow As DataRow
                         wkRows = dset.Tables("tblContacts").Select("fldContID = '" & e.DataRow(6) & "'")
-                        wkDataRow = CType(wkRows(0), DataRow)
+                        wkDataRow = wkRows(0)
 
                         ' Both options are cleared each time so a previous choice never carries
                         ' over. Organizer delete is offered only when the contact has an organizer
@@ -687,7 +678,7 @@ Partial Public Class frm_Main
                 End With
             End If
             wkRows = dset.Tables("tblContacts").Select("fldContID = '" & ContID & "'")
-            wkDataRow = CType(wkRows(0), DataRow)
+            wkDataRow = wkRows(0)
             If DeleteOutlook = True Then
                 ' A failure to find or delete the organizer contact is swallowed, so the local
                 ' contact is deleted regardless.
