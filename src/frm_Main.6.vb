@@ -15,9 +15,10 @@ Partial Public Class frm_Main
     Private Sub frm_Main_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
         'Den aktuelle SEITE des Baumansichten bereich wird aktiviert
         If swLoaded Then
-            ' Only section 0 reruns its today view when focus returns, and only after swLoaded is
-            ' set, so an Activated event that fires before loading has finished clicks nothing.
-            If swCurrSection = 0 Then cmdAdvL_Today.PerformClick()
+            ' Only the birthday section reruns its today view when focus returns, and only after
+            ' swLoaded is set, so an Activated event that fires before loading has finished clicks
+            ' nothing.
+            If swCurrSection = Form_Viewmode.AdvL_Geburtstage Then cmdAdvL_Today.PerformClick()
         End If
     End Sub
 

@@ -27,7 +27,7 @@ Partial Public Class frm_Main
         AdvL_Anniversary
         advL_Contacts
     End Enum
-    Private swCurrSection As Integer = 0
+    Private swCurrSection As Integer = Form_Viewmode.AdvL_Geburtstage
     Private swImportSection As Integer = 0
     ''' <summary>
     ''' The screen starts with the sort key "ABC_ASC".
