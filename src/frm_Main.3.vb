@@ -46,17 +46,17 @@ Partial Public Class frm_Main
 
     Private Sub SetColorConfig()
 
-        Dim wkColorName() As Color
+        Dim wkColors() As Color
         ' GetUsedColors must return at least six colours in the order assigned below; a shorter
         ' array throws IndexOutOfRangeException.
-        wkColorName = intColors.GetUsedColors(AppPath() & "\int_colorcfg.xml")
+        wkColors = intColors.GetUsedColors(AppPath() & "\int_colorcfg.xml")
 
-        wkBackColor = wkColorName(0)
-        wkTableBackColor = wkColorName(1)
-        wkTableHeaderColor = wkColorName(2)
-        wkTableSelectedColor = wkColorName(3)
-        wkMenuColor = wkColorName(4)
-        wkButtonColor = wkColorName(5)
+        wkBackColor = wkColors(0)
+        wkTableBackColor = wkColors(1)
+        wkTableHeaderColor = wkColors(2)
+        wkTableSelectedColor = wkColors(3)
+        wkMenuColor = wkColors(4)
+        wkButtonColor = wkColors(5)
 
         '
         advL_MenuSys.BackColor = wkMenuColor
@@ -479,7 +479,7 @@ Partial Public Class frm_Main
         progressImport.BringToFront()
         Application.DoEvents()
 
-        Dim allContacts As PocketOutlook.Contact
+        Dim selectedContact As PocketOutlook.Contact
         Dim peopleFolder As PocketOutlook.ContactFolder = frmMain.clsPO.PO.Contacts
         '
         Dim wkCont As Integer
@@ -515,38 +515,38 @@ Partial Public Class frm_Main
             ' dset must already exist; Fill loads tblContacts into it so contacts can be matched.
             aDAdapt.Fill(dset, "tblContacts")
 
-            Dim tblCont As DataRow
+            Dim drMyContact As DataRow
             '            
             '  ermitteln, ob der Eintrag in der Datenbank gefunden wird. Sonst neu anlegen
             '            
-            For Each allContacts In peopleFolder.Items
+            For Each selectedContact In peopleFolder.Items
                 Try
                     ' Select returns an empty array when no row has this fldOID, so the (0) index
                     ' throws and the Catch adds the contact as a new row. If several rows share
                     ' the ID, only the first is updated.
-                    tblCont = dset.Tables("tblContacts").Select("fldOID = '" & allContacts.ItemId.ToString & "'")(0)
-                    tblCont.Item("fldLastName") = allContacts.LastName
-                    tblCont.Item("fldFirstName") = allContacts.FirstName
-                    tblCont.Item("fldFileAs") = allContacts.FileAs
-                    tblCont.Item("fldBirthday") = allContacts.Birthday
-                    tblCont.Item("fldAnniversary") = allContacts.Anniversary
+                    drMyContact = dset.Tables("tblContacts").Select("fldOID = '" & selectedContact.ItemId.ToString & "'")(0)
+                    drMyContact.Item("fldLastName") = selectedContact.LastName
+                    drMyContact.Item("fldFirstName") = selectedContact.FirstName
+                    drMyContact.Item("fldFileAs") = selectedContact.FileAs
+                    drMyContact.Item("fldBirthday") = selectedContact.Birthday
+                    drMyContact.Item("fldAnniversary") = selectedContact.Anniversary
                     Application.DoEvents()
                     progressImport.Value = wkCont
                     wkCont += 1
                 Catch ex As Exception
                     'Neuer Eintrag
-                    tblCont = dset.Tables("tblContacts").NewRow
+                    drMyContact = dset.Tables("tblContacts").NewRow
                     ' fldContID gets a new value from DBaseHandling.GetGuid, while fldOID holds
                     ' the Outlook item ID used for matching.
-                    tblCont("fldContID") = DBaseHandling.GetGuid
-                    tblCont("fldOID") = allContacts.ItemId.ToString
-                    tblCont("fldLastName") = allContacts.LastName
-                    tblCont("fldFirstName") = allContacts.FirstName
-                    tblCont("fldFileAs") = allContacts.FileAs
-                    tblCont("fldBirthday") = allContacts.Birthday
-                    tblCont("fldAnniversary") = allContacts.Anniversary
-                    tblCont("fldReminderSet") = False
-                    dset.Tables("tblContacts").Rows.Add(tblCont)
+                    drMyContact("fldContID") = DBaseHandling.GetGuid
+                    drMyContact("fldOID") = selectedContact.ItemId.ToString
+                    drMyContact("fldLastName") = selectedContact.LastName
+                    drMyContact("fldFirstName") = selectedContact.FirstName
+                    drMyContact("fldFileAs") = selectedContact.FileAs
+                    drMyContact("fldBirthday") = selectedContact.Birthday
+                    drMyContact("fldAnniversary") = selectedContact.Anniversary
+                    drMyContact("fldReminderSet") = False
+                    dset.Tables("tblContacts").Rows.Add(drMyContact)
                     Application.DoEvents()
                     progressImport.Value = wkCont
                     wkCont += 1
