@@ -1,6 +1,5 @@
 Imports InTheHand.WindowsMobile.PocketOutlook
 Imports InTheHand.AdoceNet
-Imports myBirthdays.DBaseHandling
 ''' <summary>
 ''' The form has two modes, chosen by frmMain.swEditCont: True edits the contact
 ''' frmMain.swCurrContID, False enters a new one. Some state lives in checkbox Text properties.
@@ -387,9 +386,9 @@ Public Class frm_EditCont
     ''' Rebuilds the list collapsed, with one template-0 row per appointment of the contact. Item 0
     ''' is the title; item 1 is the Pocket Outlook item ID, kept in a zero-size hidden cell.
     ''' </summary>
-    Private Sub LoadAppointments(ByVal COntID As String)
+    Private Sub LoadAppointments(ByVal ContID As String)
         Dim foundrows As Data.DataRow()
-        foundrows = frmMain.dset.Tables("tblAppointments").Select("fldContID = '" & SqlEscape(COntID) & "'")
+        foundrows = frmMain.dset.Tables("tblAppointments").Select("fldContID = '" & SqlEscape(ContID) & "'")
         ' GetUpperBound is -1 when nothing matches, so the loop is skipped and only the header
         ' remains.
         Dim iMax As Integer = foundrows.GetUpperBound(0)
@@ -529,26 +528,26 @@ Public Class frm_EditCont
                     End With
                     rs.Close()
                     ' Dataset aktualisieren
-                    Dim tempFoundRows As Data.DataRow
-                    tempFoundRows = frmMain.dset.Tables("tblContacts").Select("fldContID = '" & SqlEscape(frmMain.swCurrContID) & "'")(0)
-                    tempFoundRows.Item("fldFileAs") = Me.txtLastName.Text & ", " & Me.txtFirstName.Text
-                    tempFoundRows.Item("fldLastName") = Me.txtLastName.Text
-                    tempFoundRows.Item("fldFirstName") = Me.txtFirstName.Text
+                    Dim tempFoundRow As Data.DataRow
+                    tempFoundRow = frmMain.dset.Tables("tblContacts").Select("fldContID = '" & SqlEscape(frmMain.swCurrContID) & "'")(0)
+                    tempFoundRow.Item("fldFileAs") = Me.txtLastName.Text & ", " & Me.txtFirstName.Text
+                    tempFoundRow.Item("fldLastName") = Me.txtLastName.Text
+                    tempFoundRow.Item("fldFirstName") = Me.txtFirstName.Text
                     If Me.chkBirth.Checked Then
-                        tempFoundRows.Item("fldBirthday") = Me.txtBirthday.Text
+                        tempFoundRow.Item("fldBirthday") = Me.txtBirthday.Text
                     Else
-                        tempFoundRows.Item("fldBirthday") = DBNull.Value
+                        tempFoundRow.Item("fldBirthday") = DBNull.Value
                     End If
                     If Me.chkAnni.Checked Then
-                        tempFoundRows.Item("fldAnniversary") = Me.txtAnniversary.Text
+                        tempFoundRow.Item("fldAnniversary") = Me.txtAnniversary.Text
                     Else
-                        tempFoundRows.Item("fldAnniversary") = DBNull.Value
+                        tempFoundRow.Item("fldAnniversary") = DBNull.Value
                     End If
-                    tempFoundRows.Item("fldOID") = Me.chkOutlook.Text
+                    tempFoundRow.Item("fldOID") = Me.chkOutlook.Text
                     If Me.advContApp.DataRows.Count > 0 Then
-                        tempFoundRows.Item("fldReminderSet") = True
+                        tempFoundRow.Item("fldReminderSet") = True
                     Else
-                        tempFoundRows.Item("fldReminderSet") = False
+                        tempFoundRow.Item("fldReminderSet") = False
                     End If
                     ' The Recordset has already written the database. Accepting the changes marks
                     ' the mirrored row as unchanged so the dataset agrees with the stored row.
@@ -889,9 +888,9 @@ Public Class frm_EditCont
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(int_pW_LanguageText.getMessage("msgInf_NoAppointment"), int_pW_LanguageText.getMessage("msgCapt_Error"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             'appointment aus DB löschen
-            Dim tempFoundRows As Data.DataRow
-            tempFoundRows = frmMain.dset.Tables("tblAppointments").Select("fldAppOID = '" & SqlEscape(AppOID) & "'")(0)
-            tempFoundRows.Delete()
+            Dim tempFoundRow As Data.DataRow
+            tempFoundRow = frmMain.dset.Tables("tblAppointments").Select("fldAppOID = '" & SqlEscape(AppOID) & "'")(0)
+            tempFoundRow.Delete()
             frmMain.dset.AcceptChanges()
 
             'Aus Datenbank kicken
@@ -923,8 +922,8 @@ Public Class frm_EditCont
                 End With
                 rs.Close()
 
-                tempFoundRows = frmMain.dset.Tables("tblContacts").Select("fldContID = '" & SqlEscape(frmMain.swCurrContID) & "'")(0)
-                tempFoundRows.Item("fldReminderSet") = False
+                tempFoundRow = frmMain.dset.Tables("tblContacts").Select("fldContID = '" & SqlEscape(frmMain.swCurrContID) & "'")(0)
+                tempFoundRow.Item("fldReminderSet") = False
                 frmMain.dset.AcceptChanges()
 
             End If
@@ -967,13 +966,13 @@ Public Class frm_EditCont
                 Dim temprem As String = ""
                 ' Parts that are zero are left out. 90 minutes gives 1 hour and 30 minutes, and
                 ' 10080 minutes gives 7 days, each followed by the Before text.
-                If Not tempRemdrTimeSpan.Days = CDbl("00") Then
+                If Not tempRemdrTimeSpan.Days = 0 Then
                     temprem &= CStr(tempRemdrTimeSpan.Days) & " " & int_pW_LanguageText.getMessage("Days")
                 End If
-                If Not tempRemdrTimeSpan.Hours = CDbl("00") Then
+                If Not tempRemdrTimeSpan.Hours = 0 Then
                     temprem &= " " & CStr(tempRemdrTimeSpan.Hours) & " " & int_pW_LanguageText.getMessage("Hours")
                 End If
-                If Not tempRemdrTimeSpan.Minutes = CDbl("00") Then
+                If Not tempRemdrTimeSpan.Minutes = 0 Then
                     temprem &= " " & CStr(tempRemdrTimeSpan.Minutes) & " " & int_pW_LanguageText.getMessage("Minutes")
                 End If
                 temprem &= " " & int_pW_LanguageText.getMessage("Before")
@@ -1009,9 +1008,9 @@ Public Class frm_EditCont
     ''' </summary>
     Private Function DeleteAppointment(ByVal AppID As String, ByVal currCont As String) As Boolean
         'AppID in dataset suchen und aus DB Kicken
-        Dim tempFoundRows As Data.DataRow
-        tempFoundRows = frmMain.dset.Tables("tblAppointments").Select("fldAppOID = '" & SqlEscape(AppID) & "'")(0)
-        tempFoundRows.Delete()
+        Dim tempFoundRow As Data.DataRow
+        tempFoundRow = frmMain.dset.Tables("tblAppointments").Select("fldAppOID = '" & SqlEscape(AppID) & "'")(0)
+        tempFoundRow.Delete()
         frmMain.dset.AcceptChanges()
         'Aus Datenbank kicken
         Dim strSQL As String
@@ -1038,8 +1037,8 @@ Public Class frm_EditCont
             End With
             rs.Close()
 
-            tempFoundRows = frmMain.dset.Tables("tblContacts").Select("fldContID = '" & SqlEscape(currCont) & "'")(0)
-            tempFoundRows.Item("fldReminderSet") = False
+            tempFoundRow = frmMain.dset.Tables("tblContacts").Select("fldContID = '" & SqlEscape(currCont) & "'")(0)
+            tempFoundRow.Item("fldReminderSet") = False
             frmMain.dset.AcceptChanges()
 
         End If
@@ -1235,7 +1234,7 @@ Public Class frm_EditCont
     ''' ahead. It records the appointment in tblAppointments as a default appointment (fldDefApp)
     ''' under a new event ID. That ID is returned and becomes the contact's fldBDayAppID.
     ''' </summary>
-    Private Function MakeDefaultAppBDay(ByVal Contid As String) As String
+    Private Function MakeDefaultAppBDay(ByVal ContID As String) As String
 
         Dim tempAppBDay As Appointment
         tempAppBDay = frmMain.clsPO.PO.Appointments.Items.AddNew()
@@ -1249,7 +1248,6 @@ Public Class frm_EditCont
         tempAppBDay.End = tempDate
         tempAppBDay.RecurrencePattern.PatternStartDate = tempDate
         tempAppBDay.RecurrencePattern.NoEndDate = True
-        tempAppBDay.RecurrencePattern.PatternStartTime = tempDate
         tempAppBDay.RecurrencePattern.PatternStartTime = tempDate
         tempAppBDay.RecurrencePattern.MonthOfYear = CType(tempDate.Month, Month)
         tempAppBDay.RecurrencePattern.DayOfMonth = tempDate.Day
@@ -1273,7 +1271,7 @@ Public Class frm_EditCont
             .Open(strSQL, intConDatabase, LockType.Optimistic)
             .AddNew()
             .Fields("fldEventID").Value = EventId
-            .Fields("fldContID").Value = Contid
+            .Fields("fldContID").Value = ContID
             .Fields("fldText").Value = tempAppBDay.Subject
             .Fields("fldAppOID").Value = tempAppBDay.ItemId.ToString
             .Fields("fldDefApp").Value = True
@@ -1282,7 +1280,7 @@ Public Class frm_EditCont
         rs.Close()
 
         tempNewRow.Item("fldEventID") = EventId
-        tempNewRow.Item("fldContID") = Contid
+        tempNewRow.Item("fldContID") = ContID
         tempNewRow.Item("fldText") = tempAppBDay.Subject
         tempNewRow.Item("fldAppOID") = tempAppBDay.ItemId.ToString
         tempNewRow.Item("fldDefApp") = True
@@ -1309,7 +1307,6 @@ Public Class frm_EditCont
             Dim tempDate As DateTime = New DateTime(Me.dtPickerAnni.Value.Year, Me.dtPickerAnni.Value.Month, Me.dtPickerAnni.Value.Day, 8, 0, 0)
             tempAppAnni.Start = tempDate
             tempAppAnni.End = tempDate
-            tempRecurr.PatternStartDate = tempDate
             tempRecurr.PatternStartDate = tempDate
             tempRecurr.PatternEndDate = tempDate
             ' Set after the end date, which would otherwise end the series.
