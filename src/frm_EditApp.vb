@@ -552,8 +552,8 @@ Public Class frm_EditApp
         End If
     End Sub
 
-    '\\ txtST_TT wurde angeklickt
-    Private Sub txtST_TT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblST_TT.Click
+    '\\ lblST_TT wurde angeklickt
+    Private Sub lblST_TT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblST_TT.Click
         ' Adding 12 hours serves only to flip the designator read back with "tt", e.g. 9:00 AM to
         ' 9:00 PM. GetStartTime then rebuilds the date from the picker.
         currStartTime = currStartTime.AddHours(12)
@@ -571,8 +571,8 @@ Public Class frm_EditApp
         Me.SwitchInvisible()
     End Sub
 
-    '\\ txtET_TT wurde angeklickt
-    Private Sub txtET_TT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblET_TT.Click
+    '\\ lblET_TT wurde angeklickt
+    Private Sub lblET_TT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblET_TT.Click
         ' Only the label changes here; SwitchInvisible then reads it through GetEndTime.
         currEndTime = currEndTime.AddHours(12)
         lblET_TT.Text = Format(currEndTime, "tt")
@@ -790,7 +790,6 @@ Public Class frm_EditApp
                             If rdioYearly.Checked = True Then
                                 _app.RecurrencePattern.RecurrenceType = RecurrenceType.Yearly
                                 _app.RecurrencePattern.PatternStartDate = currStartTime
-                                _app.RecurrencePattern.PatternStartDate = currStartTime
                                 _app.RecurrencePattern.PatternEndDate = currEndTime
                                 ' Set after the end date, which would otherwise end the series.
                                 _app.RecurrencePattern.NoEndDate = True
@@ -883,7 +882,6 @@ Public Class frm_EditApp
                         Else
                             If rdioYearly.Checked = True Then
                                 _app.RecurrencePattern.RecurrenceType = RecurrenceType.Yearly
-                                _app.RecurrencePattern.PatternStartDate = currStartTime
                                 _app.RecurrencePattern.PatternStartDate = currStartTime
                                 _app.RecurrencePattern.PatternEndDate = currEndTime
                                 ' Set after the end date, which would otherwise end the series.
