@@ -11,11 +11,9 @@ Public Class cls_PO
 
         Select Case type
             Case PimType.Appointment
-                Dim appt As Appointment = CType(PimItem.FromItemId(New ItemId(CInt(ItemID))), Appointment)
-                Return appt
+                Return CType(PimItem.FromItemId(New ItemId(CInt(ItemID))), Appointment)
             Case PimType.Contact
-                Dim cont As Contact = CType(PimItem.FromItemId(New ItemId(CInt(ItemID))), Contact)
-                Return cont
+                Return CType(PimItem.FromItemId(New ItemId(CInt(ItemID))), Contact)
         End Select
     End Function
     ''' <summary>

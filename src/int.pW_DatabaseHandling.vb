@@ -27,7 +27,6 @@ Public Class int_pW_DatabaseHandling
     End Function
 
     Public Function GetGuid() As String
-        Dim objGuid As New OpenNETCF.GuidEx()
         Return OpenNETCF.GuidEx.NewGuid.ToString
     End Function
 

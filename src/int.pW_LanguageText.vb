@@ -32,8 +32,7 @@ Public Class int_pW_LanguageText
         If boolError = True Then
             Return "***ERR LANG***"
         End If
-        Dim dtTable As New DataTable
-        dtTable = dsetData.Tables(0)
+        Dim dtTable As DataTable = dsetData.Tables(0)
 
         Try
             ' All texts sit in the first row of the first table, one column per TextID. An unknown
