@@ -105,8 +105,8 @@ Partial Public Class frm_Main
                                 Try
                                     ' Select returns an empty array when no row has this calendar
                                     ' item id, so indexing (0) throws and the Catch below adds a
-                                    ' new row. Any other exception in this Try is passed on by
-                                    ' that branch, so the date is skipped.
+                                    ' new row. Any other exception in this Try is not caught
+                                    ' there, so the date is skipped.
                                     drMyAppointment = dset.Tables("tblAppointments").Select("fldAppOID = '" & selectedAppointment.ItemId.ToString & "'")(0)
                                     ' A row that another contact still points at, such as the first
                                     ' of two contacts with the same date, stays with that contact.
@@ -118,8 +118,7 @@ Partial Public Class frm_Main
                                     ' at the same link row it had before.
                                     strEventID = drMyAppointment.Item("fldEventID")
                                     adptAppointments.Update(dset, "tblAppointments")
-                                Catch ex As Exception
-                                    If dset.Tables("tblAppointments").Select("fldAppOID = '" & selectedAppointment.ItemId.ToString & "'").Length > 0 Then Throw
+                                Catch ex As IndexOutOfRangeException
                                     drMyAppointment = dset.Tables("tblAppointments").NewRow
                                     ' A new link row gets a fresh GUID as its event id, which the
                                     ' contact then stores.
@@ -166,8 +165,7 @@ Partial Public Class frm_Main
                                     drMyAppointment.Item("fldText") = selectedAppointment.Subject
                                     strEventID = drMyAppointment.Item("fldEventID")
                                     adptAppointments.Update(dset, "tblAppointments")
-                                Catch ex As Exception
-                                    If dset.Tables("tblAppointments").Select("fldAppOID = '" & selectedAppointment.ItemId.ToString & "'").Length > 0 Then Throw
+                                Catch ex As IndexOutOfRangeException
                                     drMyAppointment = dset.Tables("tblAppointments").NewRow
                                     'adding a new entry is more complicated, 
                                     strEventID = DBaseHandling.GetGuid()
